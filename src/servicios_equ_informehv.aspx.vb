@@ -35,7 +35,7 @@ Partial Class servicios_equ_informehv
 
                         myUsr = FabricaUsuario.f_obtenerUsuario()
 
-                        myVar = myUsr.f_est_validarUsuario(myTec.Rows(0).Item("usuario"), Request.QueryString("pwd"), "01", Session.SessionID)
+                        myVar = myUsr.f_est_validarUsuario(myTec.Rows(0).Item("usuario"), Request.Form("pwd"), "01", Session.SessionID)
 
                         If myVar.bln_autenticado Then
                             samm_web.web.s_crearTicket(myVar, "01")
